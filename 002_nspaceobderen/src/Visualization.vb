@@ -1,0 +1,5 @@
+''' <summary>
+''' The program's visualization object, which frmStart creates.
+''' </summary>
+Public Class Visualization
+End Class

@@ -1,0 +1,3 @@
+Public Class frmAnalyzeIM
+    Inherits Form
+End Class

@@ -1,0 +1,3 @@
+Public Class frmAutoImageQC
+    Inherits Form
+End Class
