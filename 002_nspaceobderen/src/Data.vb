@@ -1,6 +1,3 @@
-Imports System.IO
-Imports System.Drawing.Imaging
-
 ''' <summary>
 ''' The data of one image folder: its samples, FOVs and image channels, the processing channels
 ''' and methods, and the cells found. Report lines, progress and a status title go out through
