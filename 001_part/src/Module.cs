@@ -1,4 +1,4 @@
-using Ciloci.Flee;
+using Flee.PublicTypes;
 
 internal class Module
 {
