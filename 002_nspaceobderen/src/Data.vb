@@ -205,15 +205,95 @@ Partial Public Class Data
                oFOV.ET(oCHN.ID).ToString(Globalization.CultureInfo.InvariantCulture) & oFOV.Ext(oCHN.ID)
     End Function
 
-    ' ---- PLACEHOLDERS, replaced by the tree/selection/move work (issue 3) and AIQC (issue 5) ---
+    ''' <summary>
+    ''' Fills the image browser: one node per sample (Name = sample ID, text
+    ''' "strSMPNr: Name (selected/total)", checked = SelUSR, colour TreeColor) holding one node per
+    ''' FOV (Name = FOV ID), and the channel list with the channel names in lCHN order.
+    ''' </summary>
     Public Sub GetTreeAndCHNlb_IM_Creation(ByVal tv As TreeView, ByVal lb As ListBox)
+        tv.BeginUpdate()
+        tv.Nodes.Clear()
+        For Each oSMP As SMP In lSMP
+            Dim SMPnode As TreeNode = tv.Nodes.Add(CStr(oSMP.ID), "")
+            SMPnode.Checked = oSMP.SelUSR
+            For Each oFOV As FOV In lFOV.Where(Function(o) o.SMPID_fk = oSMP.ID)
+                SMPnode.Nodes.Add(CStr(oFOV.ID), oFOV.strFOVNr).Checked = oFOV.SelUSR
+            Next
+            UpdateSMPnode(SMPnode, oSMP)
+        Next
+        tv.EndUpdate()
+
+        lb.Items.Clear()
+        For Each oCHN As CHN In lCHN
+            lb.Items.Add(oCHN.FileName)
+        Next
     End Sub
 
+    ''' <summary>
+    ''' Sets a sample node's text and colour from its selected and total FOVs, as the form does.
+    ''' </summary>
+    Private Sub UpdateSMPnode(ByVal SMPnode As TreeNode, ByVal oSMP As SMP)
+        oSMP.GetNrSelFOVs(lFOV)
+        SMPnode.Text = oSMP.strSMPNr & ": " & oSMP.Name & " (" & CStr(oSMP.NrSelFOVs) & "/" & CStr(oSMP.NrFOVs) & ")"
+        SMPnode.BackColor = oSMP.TreeColor
+    End Sub
+
+    ''' <summary>
+    ''' With Move False: checks (Select True) or unchecks the sample nodes whose sample names contain
+    ''' Condition (all when it is empty), or, when Samples is False, every FOV node; SelUSR is set
+    ''' on the objects too. With Move True: asks for a target folder and fills MoveFromList (in Dir)
+    ''' and MoveToList (in the target folder) afresh, paired by index, with every image file of the
+    ''' samples (with all their FOVs) or of the FOVs whose node check state equals Select. Cancel
+    ''' leaves both lists empty.
+    ''' </summary>
     Public Sub SelectMoveSamples(ByVal tv As TreeView, ByVal Move As Boolean, ByVal Samples As Boolean, ByVal [Select] As Boolean,
                                  ByVal Dir As String, ByVal Condition As String,
                                  ByVal MoveFromList As List(Of String), ByVal MoveToList As List(Of String))
+        If Not Move Then
+            For Each SMPnode As TreeNode In tv.Nodes
+                Dim oSMP As SMP = lSMP(CInt(SMPnode.Name))
+                If Samples Then
+                    If oSMP.Name.Contains(Condition) Then
+                        SMPnode.Checked = [Select]
+                        oSMP.SelUSR = [Select]
+                    End If
+                Else
+                    For Each FOVnode As TreeNode In SMPnode.Nodes
+                        FOVnode.Checked = [Select]
+                        lFOV(CInt(FOVnode.Name)).SelUSR = [Select]
+                    Next
+                    UpdateSMPnode(SMPnode, oSMP)
+                End If
+            Next
+            Exit Sub
+        End If
+
+        MoveFromList.Clear()
+        MoveToList.Clear()
+        Dim Target As String
+        Using dlg As New FolderBrowserDialog
+            dlg.Description = "Move the image files to ..."
+            dlg.SelectedPath = Dir
+            If dlg.ShowDialog() <> DialogResult.OK Then Exit Sub
+            Target = dlg.SelectedPath
+        End Using
+        For Each SMPnode As TreeNode In tv.Nodes
+            For Each FOVnode As TreeNode In SMPnode.Nodes
+                If If(Samples, SMPnode.Checked, FOVnode.Checked) = [Select] Then
+                    Dim oFOV As FOV = lFOV(CInt(FOVnode.Name))
+                    For Each oCHN As CHN In lCHN
+                        Dim fn As String = Nothing
+                        If dicFileNames.TryGetValue(oFOV.ID & "_" & oCHN.ID, fn) Then
+                            MoveFromList.Add(Path.Combine(Dir, fn))
+                            MoveToList.Add(Path.Combine(Target, fn))
+                        End If
+                    Next
+                End If
+            Next
+        Next
     End Sub
 
+    ' ---- PLACEHOLDER, replaced by AIQC (issue 5) ----------------------------------------------
     Public Sub AIQC_image_analysis(ByVal CHNid As Integer)
     End Sub
 

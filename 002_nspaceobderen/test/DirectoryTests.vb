@@ -84,4 +84,30 @@ Public Class DirectoryTests
         Assert.False(empty.DirectoryIsOk)
     End Sub
 
+    <Fact>
+    Public Sub TreeAndSelectionByNameQueryAndOfAllFOVs()
+        WriteConsistentFolder()
+        Dim d As New Data
+        d.AnalyzeDirectory(Folder, False)
+        Dim tv As New TreeView With {.CheckBoxes = True}
+        Dim lb As New ListBox
+        d.GetTreeAndCHNlb_IM_Creation(tv, lb)
+        Assert.Equal({"2", "3"}, lb.Items.Cast(Of String))
+        Assert.Equal({"0", "1"}, tv.Nodes.Cast(Of TreeNode).Select(Function(n) n.Name))
+        Assert.Equal("013: kd_A (2/2)", tv.Nodes(1).Text)
+        Assert.Equal({"2", "3"}, tv.Nodes(1).Nodes.Cast(Of TreeNode).Select(Function(n) n.Name))
+
+        Dim mf As New List(Of String), mt As New List(Of String)
+        d.SelectMoveSamples(tv, False, True, False, Folder, "", mf, mt)
+        d.SelectMoveSamples(tv, False, True, True, Folder, "kd", mf, mt)
+        Assert.Equal({False, True}, tv.Nodes.Cast(Of TreeNode).Select(Function(n) n.Checked))
+        Assert.Equal({False, True}, d.lSMP.Select(Function(s) s.SelUSR))
+
+        d.SelectMoveSamples(tv, False, False, False, Folder, "", mf, mt)
+        Assert.True(d.lFOV.All(Function(f) Not f.SelUSR) And tv.Nodes(1).Nodes.Cast(Of TreeNode).All(Function(n) Not n.Checked))
+        Assert.Equal("012: S12 (0/2)", tv.Nodes(0).Text)
+        Assert.Equal(Color.OrangeRed, tv.Nodes(0).BackColor)
+        Assert.Empty(mf)
+    End Sub
+
 End Class
