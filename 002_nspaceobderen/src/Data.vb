@@ -293,8 +293,32 @@ Partial Public Class Data
         Next
     End Sub
 
-    ' ---- PLACEHOLDER, replaced by AIQC (issue 5) ----------------------------------------------
+    ''' <summary>
+    ''' Automated image quality control of one image channel: reads that channel's image of every
+    ''' FOV and stores in FOV.QCpara(CHNid) the mean (MGV), lowest (MGVmin) and highest (MGVmax)
+    ''' grey value and the contrast (standard deviation of the grey values); then marks
+    ''' AIQCdone(CHNid). Progress goes out in percent.
+    ''' </summary>
     Public Sub AIQC_image_analysis(ByVal CHNid As Integer)
+        If IsNothing(AIQCdone) Then ReDim AIQCdone(lCHN.Count - 1)
+        For i As Integer = 0 To lFOV.Count - 1
+            Dim oFOV As FOV = lFOV(i)
+            Dim grey(,) As Single = GetGreyValues(Path.Combine(DirImages, GetImageFN(lSMP(oFOV.SMPID_fk), oFOV, lCHN(CHNid))))
+            Dim sum As Double = 0, sum2 As Double = 0
+            Dim min As Single = Single.MaxValue
+            Dim max As Single = Single.MinValue
+            For Each g As Single In grey
+                sum += g
+                sum2 += CDbl(g) * g
+                If g < min Then min = g
+                If g > max Then max = g
+            Next
+            Dim mean As Double = sum / grey.Length
+            oFOV.QCpara(CHNid) = New FOV.QCparameter With {.MGV = CSng(mean), .MGVmin = min, .MGVmax = max,
+                                                          .Contrast = CSng(Math.Sqrt(Math.Max(0, sum2 / grey.Length - mean * mean)))}
+            RaiseEvent UpdateProgres(100 * (i + 1) / lFOV.Count)
+        Next
+        AIQCdone(CHNid) = True
     End Sub
 
 End Class
