@@ -147,6 +147,11 @@ Public Class frmCreateIM
 
             Next j
 
+            ' the sample's count and colour follow its FOVs, as after a click on a FOV
+            oSMP.GetNrSelFOVs(myData.lFOV)
+            SMPnode.Text = oSMP.strSMPNr & ": " & oSMP.Name & " (" & CStr(oSMP.NrSelFOVs) & "/" & CStr(oSMP.NrFOVs) & ")"
+            SMPnode.BackColor = oSMP.TreeColor
+
         Next i
 
     End Sub
