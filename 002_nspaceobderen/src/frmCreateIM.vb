@@ -710,6 +710,7 @@ Public Class frmCreateIM
         ' Writes into the channel's own method object, so the change applies without re-adding the
         ' channel.
         UpdateIPMfromForm(IPCHN.Method)
+        IPCHN.Method.IPM_Name = lbMethod.SelectedItem.ToString
 
         ' The proper color should be asigned in the column.
         ' Note: this is done again when an image is created because
@@ -727,9 +728,8 @@ Public Class frmCreateIM
 
         ' add the text of the binary image on which the image processing mthod should be applied (if not reference is used)
         '   Note: it should be channel 0 (from here: https://stackoverflow.com/questions/5801592/select-first-item-in-a-listbox-in-vb-net)
-        If lbBinImg.SelectedIndex > 0 Then
-            ' Only an index above 0 stores a binary image; index 0 and no selection both give an
-            ' empty name and ID -1.
+        If lbBinImg.SelectedIndex >= 0 Then
+            ' No selection gives an empty name and ID -1.
             IPCHN.ImgBinName = lbBinImg.SelectedItem.ToString
             IPCHN.ImgBinID = lbBinImg.SelectedIndex
         Else
@@ -909,7 +909,7 @@ Public Class frmCreateIM
 
         ' add the text of the binary image on which the image processing mthod should be applied 
         '   Note: it should be channel 0 (from here: https://stackoverflow.com/questions/5801592/select-first-item-in-a-listbox-in-vb-net)
-        If lbBinImg.SelectedIndex > 0 Then
+        If lbBinImg.SelectedIndex >= 0 Then
             ' Same binary-image rule as in cmdUpdate_Click.
             IPCHN.ImgBinName = lbBinImg.SelectedItem.ToString
             IPCHN.ImgBinID = lbBinImg.SelectedIndex
