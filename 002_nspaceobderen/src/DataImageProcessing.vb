@@ -264,7 +264,7 @@ Partial Public Class Data
 
         For Each reg In regions
             Dim cl As New CELL With {.ID = lCELL.Count, .CHNID_fk = c, .SMPID_fk = oFOV.SMPID_fk, .FOVID_fk = oFOV.ID}
-            Dim sx, sy As Double, per As Integer
+            Dim sx As Double = 0, sy As Double = 0, per As Integer = 0
             For Each p In reg
                 Dim x As Integer = p Mod w, y As Integer = p \ w
                 sx += x : sy += y
