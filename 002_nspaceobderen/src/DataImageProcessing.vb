@@ -14,14 +14,14 @@ Partial Public Class Data
             .IPM_Name = "Fixed threshold", .IPM_color = Color.Cyan, .Preset = True,
             .IPM_Description = "Bright objects on a dark background: smoothed, grey value above a fixed level, holes filled.",
             .Pre_Lowpass = True, .Seg_ThresholdFixedOffset = 50,
-            .Post_Open = True, .Post_FillHoles = True,
+            .Post_FillHoles = True,
             .Post_RemoveRegions = True, .Post_RemoveRegionsMin = 10, .Post_RemoveRegionsMax = 100000})
         lIPM.Add(New ImageProcessingMethod With {
             .IPM_Name = "Dynamic threshold", .IPM_color = Color.Lime, .Preset = True,
             .IPM_Description = "Objects on an uneven background: grey value above the local mean (51 px) plus an offset.",
             .Pre_Lowpass = True, .Seg_ThresholdFixed = False, .Seg_ThresholdDyanmic = True,
             .Seg_ThresholdDynamicKernelSize = 51, .Seg_ThersholdDynamicOffset = 10,
-            .Post_Open = True, .Post_FillHoles = True,
+            .Post_FillHoles = True,
             .Post_RemoveRegions = True, .Post_RemoveRegionsMin = 10, .Post_RemoveRegionsMax = 100000})
         lIPM.Add(New ImageProcessingMethod With {
             .IPM_Name = "Dark objects", .IPM_color = Color.Orange, .Preset = True,
