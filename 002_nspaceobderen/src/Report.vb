@@ -864,13 +864,12 @@ Public Class Report
                 Dim _rCtrlSMP_CF As RCtrlSMP_Feat
                 Dim _rCtrlSMP_CFA As RCtrlSMP_FeatAdd
 
-                ' In the sample report the count columns take NrSet, NrSubSet and Perc as they
-                ' are; the doShow test is applied only to the feature flags below.
-                .NrSet = _rCtrlSMP_C.NrSet
+                ' As in the ROI report, a count column needs its own check box and doShow.
+                .NrSet = _rCtrlSMP_C.NrSet And _rCtrlSMP_C.doShow
                 ReDim .vNrSet(_NrSMP)
-                .NrSubSet = _rCtrlSMP_C.NrSubSet
+                .NrSubSet = _rCtrlSMP_C.NrSubSet And _rCtrlSMP_C.doShow
                 ReDim .vNrSubSet(_NrSMP)
-                .Percentage = _rCtrlSMP_C.Perc
+                .Percentage = _rCtrlSMP_C.Perc And _rCtrlSMP_C.doShow
                 ReDim .vPercentage(_NrSMP)
 
                 _rCtrlSMP_CF = lCtrlSMP_CF.Find(Function(o) o.Name = CStr(kCHN) + "Area")
