@@ -189,4 +189,57 @@ Public Class AnalysisTests
         Assert.Contains(vbCrLf + "9" + vbTab + "beta", r.strCellReport)
     End Sub
 
+    <Fact>
+    Public Sub WindowLoadsIM3AppliesDefinitionsAndOpensReports()
+        Dim d As Data = MakeData()
+        For Each c In d.lCHN
+            c.Method = New ImageProcessingMethod
+            c.ImgRefID = c.ID
+            c.ImgAddID.AddRange(c.ImgAddName.Select(Function(x) 1))
+        Next
+        For Each f In d.lFOV
+            f.Ext.AddRange({".png", ".png"})
+        Next
+        d.lCHNip = d.lCHN
+        Dim fn As String = Path.Combine(Path.GetTempPath(), "anatest_" + Guid.NewGuid.ToString("N") + ".IM3")
+        d.WriteIM3(fn)
+        StartFFN = fn
+        Dim w As New frmAnalyzeIM
+        Try
+            w.Show()
+            ' The file holds no definitions: every object inside the frame is in the Set.
+            Assert.Equal({"DAPI", "GFP"}, w.lbCHN.Items.Cast(Of String))
+            Assert.Equal(5D, w.nudCFBottom.Value)
+            Assert.Contains("DAPI: Set 5, SubSet 0 of 8 objects", w.txtResult.Text)
+
+            w.txtDefSet.Text = "Area > 6"
+            w.txtDefSubSet.Text = "MGV >= 100"
+            w.cmdApply.PerformClick()
+            Assert.Contains("DAPI: Set 4, SubSet 2 of 8 objects" + vbNewLine + "GFP: Set 2, SubSet 0 of 2 objects", w.txtResult.Text)
+
+            ' Rejected: Flee's message, and definitions, frame and cells stay as they were.
+            w.txtDefSet.Text = "Area >"
+            w.nudCFLeft.Value = 0
+            w.cmdApply.PerformClick()
+            Assert.Contains("DAPI: SyntaxError", w.txtResult.Text)
+            Assert.Equal("Area > 6", w.myData.lCHN(0).DefSet)
+            Assert.Equal(5, w.myData.CF_offset_Left)
+            Assert.Equal(ExpSet.Take(8), w.myData.lCELL.Take(8).Select(Function(o) o.ValSet))
+
+            w.TabControl.SelectedTab = w.tabSMPReport
+            w.cmdSMPReport.PerformClick()
+            Dim t As frmText = Application.OpenForms.OfType(Of frmText).Last
+            Assert.Equal("3", Column(t.Message, "alpha", "DAPI", "Nr_Set"))
+            t.Close()
+            w.TabControl.SelectedTab = w.tabCellReport
+            w.cmdCellReport.PerformClick()
+            t = Application.OpenForms.OfType(Of frmText).Last
+            Assert.Contains("Cell Report for CHN: DAPI; Cells: 3; Selection: Set", t.Message)
+            t.Close()
+        Finally
+            w.Close()
+            File.Delete(fn)
+        End Try
+    End Sub
+
 End Class
