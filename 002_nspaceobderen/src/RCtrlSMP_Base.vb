@@ -19,12 +19,12 @@ Public MustInherit Class RCtrlSMP_Base
         Controls.Add(lblName)
         For i As Integer = 0 To Flags.Length - 1
             Dim chk As New CheckBox With {.Tag = Flags(i), .Text = Captions(i)}
-            chk.SetBounds(140 + 64 * i, 0, 64, 16)
+            chk.SetBounds(140 + 72 * i, 0, 72, 16)
             AddHandler chk.CheckedChanged, Sub(s As Object, e As EventArgs) Me.GetType().GetField(CStr(s.Tag)).SetValue(Me, CType(s, CheckBox).Checked)
             Controls.Add(chk)
             lChk.Add(chk)
         Next
-        Size = New Size(140 + 64 * Flags.Length, h)
+        Size = New Size(140 + 72 * Flags.Length, h)
         UpdateUIfromVar()
     End Sub
 
