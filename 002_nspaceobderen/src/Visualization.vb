@@ -79,7 +79,7 @@ Public Class Visualization
     ''' Draws the FOV at position FOVID with the reference image of the channel at position CHNID
     ''' (black when missing): that channel's cells in the channel colour (Set cells with a thick
     ''' ring and a cross, the others with a thin dotted ring), the FOV's ROIs that are not deleted
-    ''' (yellow, with their name), its marks in their marker's shape and colour, and the open
+    ''' (orange, with their name), its marks in their marker's shape and colour, and the open
     ''' polygon being drawn (cyan).
     ''' </summary>
     Public Function DrawFOV(ByVal IMD As Data, ByVal FOVID As Integer, ByVal CHNID As Integer, ByVal lROI As List(Of ROI),
@@ -104,7 +104,7 @@ Public Class Visualization
 
         Using g As Graphics = Graphics.FromImage(bmp),
               pSet As New Pen(oCHN.Color, 2), pOther As New Pen(oCHN.Color, 1),
-              pROI As New Pen(Color.Yellow, 2), pOpen As New Pen(Color.Cyan, 1), f As New Font("Arial", 9)
+              pROI As New Pen(Color.Orange, 2), pOpen As New Pen(Color.Cyan, 1), f As New Font("Arial", 9)
             pOther.DashStyle = Drawing2D.DashStyle.Dot
             For Each c As CELL In IMD.lCELL.Where(Function(o) o.FOVID_fk = FOVID And o.CHNID_fk = CHNID)
                 Dim rad As Single = CSng(Math.Max(2, Math.Sqrt(c.AreaOC / Math.PI)))
@@ -118,7 +118,7 @@ Public Class Visualization
             Next
             For Each r As ROI In lROI.Where(Function(o) o.FOVID_fk = FOVID And Not o.deleted And o.Valid)
                 g.DrawPolygon(pROI, r.P)
-                g.DrawString(r.Name, f, Brushes.Yellow, r.P(0))
+                g.DrawString(r.Name, f, Brushes.Orange, r.P(0))
             Next
             For Each m As Mark In lMark.Where(Function(o) o.FOVID_fk = FOVID)
                 Dim mk As Marker = lMarker.Find(Function(o) o.ID = m.MarkerID_fk)
