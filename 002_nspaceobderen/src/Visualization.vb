@@ -5,15 +5,12 @@
 Public Class Visualization
 
     ''' <summary>
-    ''' The reference image of a processing channel in one FOV: the file in DirImages named
-    ''' SSS_FFF_channelname_..., with the channel name ImgRefName. Empty when there is none.
+    ''' The reference image of a processing channel in one FOV (Data.GetImageFN in DirImages);
+    ''' empty when the file is missing.
     ''' </summary>
-    Public Function GetRefImageFN(ByVal IMD As Data, ByVal oFOV As FOV, ByVal oCHN As CHN) As String
-        If Not Directory.Exists(IMD.DirImages) Then Return ""
-        Dim head As String = IMD.lSMP(oFOV.SMPID_fk).strSMPNr + "_" + oFOV.strFOVNr + "_" + oCHN.ImgRefName + "_"
-        Dim fn As String = Directory.GetFiles(IMD.DirImages, head + "*").FirstOrDefault
-        If fn Is Nothing Then Return ""
-        Return fn
+    Private Function RefImageFN(ByVal IMD As Data, ByVal oFOV As FOV, ByVal oCHN As CHN) As String
+        Dim fn As String = Path.Combine(IMD.DirImages, IMD.GetImageFN(IMD.lSMP(oFOV.SMPID_fk), oFOV, oCHN))
+        Return If(File.Exists(fn), fn, "")
     End Function
 
     ''' <summary>
@@ -53,7 +50,7 @@ Public Class Visualization
 
             Dim b As Rectangle = Rectangle.Round(gp.GetBounds)
             For Each oCHN As CHN In IMD.lCHN
-                Dim fn As String = GetRefImageFN(IMD, oFOV, oCHN)
+                Dim fn As String = RefImageFN(IMD, oFOV, oCHN)
                 Dim gv As New List(Of Single)
                 If fn <> "" Then
                     Dim g As Single(,) = Data.GetGreyValues(fn)
@@ -86,7 +83,7 @@ Public Class Visualization
                             ByVal lMark As List(Of Mark), ByVal lMarker As List(Of Marker), ByVal OpenPolygon As List(Of Point)) As Bitmap
         Dim oFOV As FOV = IMD.lFOV(FOVID)
         Dim oCHN As CHN = IMD.lCHN(CHNID)
-        Dim fn As String = GetRefImageFN(IMD, oFOV, oCHN)
+        Dim fn As String = RefImageFN(IMD, oFOV, oCHN)
         Dim bmp As Bitmap
         If fn <> "" Then
             Using img As Image = Image.FromFile(fn)

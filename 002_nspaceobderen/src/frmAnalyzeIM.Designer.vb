@@ -439,6 +439,190 @@ Partial Class frmAnalyzeIM
         CType(Me.nudCFRight, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.nudCFTop, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.nudCFBottom, System.ComponentModel.ISupportInitialize).EndInit()
+        '
+        ' FOV view (tabFOV): image with cells, ROIs and marks; ROI and marker controls
+        '
+        Me.picFOV = New System.Windows.Forms.PictureBox()
+        Me.pnlFOVLeft = New System.Windows.Forms.Panel()
+        Me.lblFOVPick = New System.Windows.Forms.Label()
+        Me.cboFOV = New System.Windows.Forms.ComboBox()
+        Me.lblFOVChn = New System.Windows.Forms.Label()
+        Me.cboFOVChn = New System.Windows.Forms.ComboBox()
+        Me.optDrawROI = New System.Windows.Forms.RadioButton()
+        Me.optPlaceMark = New System.Windows.Forms.RadioButton()
+        Me.cmdCloseROI = New System.Windows.Forms.Button()
+        Me.cmdDiscardPoints = New System.Windows.Forms.Button()
+        Me.lblROIs = New System.Windows.Forms.Label()
+        Me.lbROI = New System.Windows.Forms.ListBox()
+        Me.cmdDeleteROI = New System.Windows.Forms.Button()
+        Me.lblMarkers = New System.Windows.Forms.Label()
+        Me.cboMarkerShape = New System.Windows.Forms.ComboBox()
+        Me.cmdAddMarker = New System.Windows.Forms.Button()
+        Me.lbMarker = New System.Windows.Forms.ListBox()
+        Me.lblFOVStatus = New System.Windows.Forms.Label()
+        Me.pnlROIReport = New System.Windows.Forms.Panel()
+        Me.cmdROIReport = New System.Windows.Forms.Button()
+        Me.lblROIReport = New System.Windows.Forms.Label()
+        '
+        'picFOV
+        '
+        Me.picFOV.BackColor = System.Drawing.Color.Black
+        Me.picFOV.Cursor = System.Windows.Forms.Cursors.Cross
+        Me.picFOV.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.picFOV.Name = "picFOV"
+        Me.picFOV.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
+        Me.picFOV.TabStop = False
+        '
+        'pnlFOVLeft
+        '
+        Me.pnlFOVLeft.AutoScroll = True
+        Me.pnlFOVLeft.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblFOVPick, Me.cboFOV, Me.lblFOVChn, Me.cboFOVChn, Me.optDrawROI, Me.optPlaceMark, Me.cmdCloseROI, Me.cmdDiscardPoints, Me.lblROIs, Me.lbROI, Me.cmdDeleteROI, Me.lblMarkers, Me.cboMarkerShape, Me.cmdAddMarker, Me.lbMarker, Me.lblFOVStatus})
+        Me.pnlFOVLeft.Dock = System.Windows.Forms.DockStyle.Left
+        Me.pnlFOVLeft.Name = "pnlFOVLeft"
+        Me.pnlFOVLeft.Size = New System.Drawing.Size(240, 500)
+        '
+        'lblFOVPick
+        '
+        Me.lblFOVPick.AutoSize = True
+        Me.lblFOVPick.Location = New System.Drawing.Point(6, 6)
+        Me.lblFOVPick.Name = "lblFOVPick"
+        Me.lblFOVPick.Text = "FOV (sample, FOV: name):"
+        '
+        'cboFOV
+        '
+        Me.cboFOV.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboFOV.Location = New System.Drawing.Point(6, 22)
+        Me.cboFOV.Name = "cboFOV"
+        Me.cboFOV.Size = New System.Drawing.Size(226, 21)
+        '
+        'lblFOVChn
+        '
+        Me.lblFOVChn.AutoSize = True
+        Me.lblFOVChn.Location = New System.Drawing.Point(6, 50)
+        Me.lblFOVChn.Name = "lblFOVChn"
+        Me.lblFOVChn.Text = "Channel (image and cells):"
+        '
+        'cboFOVChn
+        '
+        Me.cboFOVChn.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboFOVChn.Location = New System.Drawing.Point(6, 66)
+        Me.cboFOVChn.Name = "cboFOVChn"
+        Me.cboFOVChn.Size = New System.Drawing.Size(226, 21)
+        '
+        'optDrawROI
+        '
+        Me.optDrawROI.Checked = True
+        Me.optDrawROI.Location = New System.Drawing.Point(6, 96)
+        Me.optDrawROI.Name = "optDrawROI"
+        Me.optDrawROI.Size = New System.Drawing.Size(226, 20)
+        Me.optDrawROI.Text = "Clicks draw a ROI"
+        '
+        'optPlaceMark
+        '
+        Me.optPlaceMark.Location = New System.Drawing.Point(6, 118)
+        Me.optPlaceMark.Name = "optPlaceMark"
+        Me.optPlaceMark.Size = New System.Drawing.Size(226, 20)
+        Me.optPlaceMark.Text = "Clicks place marks"
+        '
+        'cmdCloseROI
+        '
+        Me.cmdCloseROI.Location = New System.Drawing.Point(6, 144)
+        Me.cmdCloseROI.Name = "cmdCloseROI"
+        Me.cmdCloseROI.Size = New System.Drawing.Size(110, 24)
+        Me.cmdCloseROI.Text = "Close ROI"
+        '
+        'cmdDiscardPoints
+        '
+        Me.cmdDiscardPoints.Location = New System.Drawing.Point(122, 144)
+        Me.cmdDiscardPoints.Name = "cmdDiscardPoints"
+        Me.cmdDiscardPoints.Size = New System.Drawing.Size(110, 24)
+        Me.cmdDiscardPoints.Text = "Discard points"
+        '
+        'lblROIs
+        '
+        Me.lblROIs.AutoSize = True
+        Me.lblROIs.Location = New System.Drawing.Point(6, 176)
+        Me.lblROIs.Name = "lblROIs"
+        Me.lblROIs.Text = "ROIs (all FOVs):"
+        '
+        'lbROI
+        '
+        Me.lbROI.Location = New System.Drawing.Point(6, 192)
+        Me.lbROI.Name = "lbROI"
+        Me.lbROI.Size = New System.Drawing.Size(226, 108)
+        '
+        'cmdDeleteROI
+        '
+        Me.cmdDeleteROI.Location = New System.Drawing.Point(6, 304)
+        Me.cmdDeleteROI.Name = "cmdDeleteROI"
+        Me.cmdDeleteROI.Size = New System.Drawing.Size(110, 24)
+        Me.cmdDeleteROI.Text = "Delete ROI"
+        '
+        'lblMarkers
+        '
+        Me.lblMarkers.AutoSize = True
+        Me.lblMarkers.Location = New System.Drawing.Point(6, 338)
+        Me.lblMarkers.Name = "lblMarkers"
+        Me.lblMarkers.Text = "Markers (shape of a new one):"
+        '
+        'cboMarkerShape
+        '
+        Me.cboMarkerShape.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboMarkerShape.Items.AddRange(New Object() {"Square", "Circle", "Triangle"})
+        Me.cboMarkerShape.Location = New System.Drawing.Point(6, 355)
+        Me.cboMarkerShape.Name = "cboMarkerShape"
+        Me.cboMarkerShape.Size = New System.Drawing.Size(110, 21)
+        '
+        'cmdAddMarker
+        '
+        Me.cmdAddMarker.Location = New System.Drawing.Point(122, 354)
+        Me.cmdAddMarker.Name = "cmdAddMarker"
+        Me.cmdAddMarker.Size = New System.Drawing.Size(110, 24)
+        Me.cmdAddMarker.Text = "Add marker..."
+        '
+        'lbMarker
+        '
+        Me.lbMarker.Location = New System.Drawing.Point(6, 382)
+        Me.lbMarker.Name = "lbMarker"
+        Me.lbMarker.Size = New System.Drawing.Size(226, 82)
+        '
+        'lblFOVStatus
+        '
+        Me.lblFOVStatus.Location = New System.Drawing.Point(6, 470)
+        Me.lblFOVStatus.Name = "lblFOVStatus"
+        Me.lblFOVStatus.Size = New System.Drawing.Size(226, 60)
+        '
+        'tabFOV
+        '
+        Me.tabFOV.Controls.Add(Me.picFOV)
+        Me.tabFOV.Controls.Add(Me.pnlFOVLeft)
+        '
+        'pnlROIReport
+        '
+        Me.pnlROIReport.Controls.Add(Me.cmdROIReport)
+        Me.pnlROIReport.Controls.Add(Me.lblROIReport)
+        Me.pnlROIReport.Dock = System.Windows.Forms.DockStyle.Right
+        Me.pnlROIReport.Name = "pnlROIReport"
+        Me.pnlROIReport.Size = New System.Drawing.Size(184, 400)
+        '
+        'cmdROIReport
+        '
+        Me.cmdROIReport.Location = New System.Drawing.Point(8, 8)
+        Me.cmdROIReport.Name = "cmdROIReport"
+        Me.cmdROIReport.Size = New System.Drawing.Size(168, 28)
+        Me.cmdROIReport.Text = "Create ROI report"
+        '
+        'lblROIReport
+        '
+        Me.lblROIReport.Location = New System.Drawing.Point(8, 44)
+        Me.lblROIReport.Name = "lblROIReport"
+        Me.lblROIReport.Size = New System.Drawing.Size(168, 120)
+        Me.lblROIReport.Text = "One row per ROI that is not deleted, on a selected FOV of a selected sample: the cells of each channel and the marks inside it. The options marks and ET of the sample report tab apply."
+        '
+        'tabROIReport
+        '
+        Me.tabROIReport.AutoScroll = True
+        Me.tabROIReport.Controls.Add(Me.pnlROIReport)
         Me.TabControl.ResumeLayout(False)
         Me.tabDefinitions.ResumeLayout(False)
         Me.tabDefinitions.PerformLayout()
@@ -493,4 +677,25 @@ Partial Class frmAnalyzeIM
     Friend WithEvents lbCellRepSMP As System.Windows.Forms.ListBox
     Friend WithEvents lbCellRepFEAT As System.Windows.Forms.ListBox
     Friend WithEvents cmdCellReport As System.Windows.Forms.Button
+    Friend WithEvents picFOV As System.Windows.Forms.PictureBox
+    Friend WithEvents pnlFOVLeft As System.Windows.Forms.Panel
+    Friend WithEvents lblFOVPick As System.Windows.Forms.Label
+    Friend WithEvents cboFOV As System.Windows.Forms.ComboBox
+    Friend WithEvents lblFOVChn As System.Windows.Forms.Label
+    Friend WithEvents cboFOVChn As System.Windows.Forms.ComboBox
+    Friend WithEvents optDrawROI As System.Windows.Forms.RadioButton
+    Friend WithEvents optPlaceMark As System.Windows.Forms.RadioButton
+    Friend WithEvents cmdCloseROI As System.Windows.Forms.Button
+    Friend WithEvents cmdDiscardPoints As System.Windows.Forms.Button
+    Friend WithEvents lblROIs As System.Windows.Forms.Label
+    Friend WithEvents lbROI As System.Windows.Forms.ListBox
+    Friend WithEvents cmdDeleteROI As System.Windows.Forms.Button
+    Friend WithEvents lblMarkers As System.Windows.Forms.Label
+    Friend WithEvents cboMarkerShape As System.Windows.Forms.ComboBox
+    Friend WithEvents cmdAddMarker As System.Windows.Forms.Button
+    Friend WithEvents lbMarker As System.Windows.Forms.ListBox
+    Friend WithEvents lblFOVStatus As System.Windows.Forms.Label
+    Friend WithEvents cmdROIReport As System.Windows.Forms.Button
+    Friend WithEvents pnlROIReport As System.Windows.Forms.Panel
+    Friend WithEvents lblROIReport As System.Windows.Forms.Label
 End Class

@@ -32,11 +32,12 @@ Public Class ROITests
         WriteImage("001_001_A_mouse_100.png", Function(x, y) If(x >= 15 And x < 25 And y >= 15 And y < 25, 200, 100))
         WriteImage("001_001_B_mouse_100.png", Function(x, y) 60)
         Dim d As New Data With {.DirImages = dir}
-        d.lCHN.Add(New CHN With {.ID = 0, .UsrName = "chA", .ImgRefName = "A", .Color = Color.Red})
-        d.lCHN.Add(New CHN With {.ID = 1, .UsrName = "chB", .ImgRefName = "B", .Color = Color.Green})
+        d.lCHN.Add(New CHN With {.ID = 0, .UsrName = "chA", .FileName = "A", .Color = Color.Red})
+        d.lCHN.Add(New CHN With {.ID = 1, .UsrName = "chB", .FileName = "B", .Color = Color.Green})
         d.lSMP.Add(New SMP With {.ID = 0, .Name = "mouse", .strSMPNr = "001", .NrFOVs = 2})
         For f = 0 To 1
-            d.lFOV.Add(New FOV With {.ID = f, .SMPID_fk = 0, .strFOVNr = "00" + CStr(f + 1), .ImgWidth = 40, .ImgHeight = 40})
+            d.lFOV.Add(New FOV With {.ID = f, .SMPID_fk = 0, .strFOVNr = "00" + CStr(f + 1), .ImgWidth = 40, .ImgHeight = 40,
+                       .ET = New List(Of Single) From {100, 100}, .Ext = New List(Of String) From {".png", ".png"}})
         Next
         Return d
     End Function
