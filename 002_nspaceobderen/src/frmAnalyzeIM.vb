@@ -285,10 +285,7 @@ Public Class frmAnalyzeIM
         myReport.flgReportShowMarks = chkShowMarks.Checked
         myReport.flgReportShowET = chkShowET.Checked
         myReport.CreateROIReport(myData, myData.lCHN, myData.lCELL, myData.lSMP, myData.lFOV, lROI, lMark, lMarker)
-        Dim f As New frmText
-        f.Message = myReport.strRoiReport
-        f.Text = "ROI report"
-        f.Show()
+        ShowText("ROI report", myReport.strRoiReport)
     End Sub
 
 End Class
