@@ -2,31 +2,15 @@
 ''' Automated image quality control through Data, as frmCreateIM.DoAIQC_analysis calls it.
 ''' </summary>
 Public Class AIQCTests
-    Implements IDisposable
-
-    Private ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "aiqctest_" & Guid.NewGuid.ToString("N"))
-
-    Public Sub New()
-        Directory.CreateDirectory(Folder)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Directory.Delete(Folder, True)
-    End Sub
+    Inherits TestFolder
 
     <Fact>
     Public Sub MeasuresOfAKnownImageForTheChannelAskedOnly()
         ' channel "B" of FOV 001: left half grey 50, right half 150 (mean 100, SD 50)
-        Using bmp As New Bitmap(40, 30)
-            Using g As Graphics = Graphics.FromImage(bmp)
-                g.Clear(Color.FromArgb(150, 150, 150))
-                g.FillRectangle(New SolidBrush(Color.FromArgb(50, 50, 50)), 0, 0, 20, 30)
-            End Using
-            bmp.Save(Path.Combine(Folder, "001_001_B_s_0.png"), Imaging.ImageFormat.Png)
-        End Using
-        DirectoryTests.WriteImage(Folder, "001_002_B_s_0.png", 80)
-        DirectoryTests.WriteImage(Folder, "001_001_A_s_0.png", 200)
-        DirectoryTests.WriteImage(Folder, "001_002_A_s_0.png", 200)
+        WriteImage("001_001_B_s_0.png", Function(x, y) If(x < 20, 50, 150))
+        WriteImage("001_002_B_s_0.png", Function(x, y) 80)
+        WriteImage("001_001_A_s_0.png", Function(x, y) 200)
+        WriteImage("001_002_A_s_0.png", Function(x, y) 200)
         Dim d As New Data
         d.AnalyzeDirectory(Folder, False)
         Dim progress As New List(Of Double)

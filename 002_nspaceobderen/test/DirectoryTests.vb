@@ -2,34 +2,19 @@
 ''' Directory analysis, image browser tree and sample/FOV selection, through Data as frmCreateIM calls it.
 ''' </summary>
 Public Class DirectoryTests
-    Implements IDisposable
-
-    Private ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "dirtest_" & Guid.NewGuid.ToString("N"))
-
-    Public Sub New()
-        Directory.CreateDirectory(Folder)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Directory.Delete(Folder, True)
-    End Sub
+    Inherits TestFolder
 
     ''' <summary>
-    ''' Writes a 40x30 grey image (every pixel grey) into the test folder.
+    ''' Writes a 40x30 image, grey 100 everywhere.
     ''' </summary>
-    Friend Shared Sub WriteImage(ByVal Folder As String, ByVal Name As String, Optional ByVal Grey As Integer = 100)
-        Using bmp As New Bitmap(40, 30)
-            Using g As Graphics = Graphics.FromImage(bmp)
-                g.Clear(Color.FromArgb(Grey, Grey, Grey))
-            End Using
-            bmp.Save(Path.Combine(Folder, Name), Imaging.ImageFormat.Png)
-        End Using
+    Private Overloads Sub WriteImage(ByVal Name As String)
+        WriteImage(Name, Function(x, y) 100, 40, 30)
     End Sub
 
     Private Sub WriteConsistentFolder()
         For Each n In {"012_003_2_S12_0.jpg", "012_003_3_S12_0.jpg", "012_004_2_S12_0.jpg", "012_004_3_S12_0.jpg",
                        "013_001_2_kd_A_0.5.png", "013_001_3_kd_A_150.png", "013_002_2_kd_A_0.5.png", "013_002_3_kd_A_150.png"}
-            WriteImage(Folder, n)
+            WriteImage(n)
         Next
     End Sub
 
@@ -65,11 +50,11 @@ Public Class DirectoryTests
     <Fact>
     Public Sub ProblemsAreReportedAndMakeTheFolderNotOk()
         WriteConsistentFolder()
-        WriteImage(Folder, "overview.png")
-        WriteImage(Folder, "014_001_2_X_abc.png")
+        WriteImage("overview.png")
+        WriteImage("014_001_2_X_abc.png")
         File.Delete(Path.Combine(Folder, "012_004_3_S12_0.jpg"))
-        WriteImage(Folder, "013_003_2_other_0.png")
-        WriteImage(Folder, "013_003_3_other_0.png")
+        WriteImage("013_003_2_other_0.png")
+        WriteImage("013_003_3_other_0.png")
         Dim d As New Data
         d.AnalyzeDirectory(Folder, False)
 

@@ -4,40 +4,20 @@
 ''' them, DoImageProcessing.
 ''' </summary>
 Public Class ImageProcessingTests
-    Implements IDisposable
+    Inherits TestFolder
 
-    Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "iprtest_" & Guid.NewGuid.ToString("N"))
     ' Three discs of radius 5 (81 pixels each).
     Private ReadOnly discs As Integer(,) = {{9, 10, 5}, {29, 12, 5}, {18, 29, 5}}
 
-    Public Sub New()
-        Directory.CreateDirectory(dir)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Directory.Delete(dir, True)
-    End Sub
-
     ''' <summary>Writes a 40x40 PNG whose grey value at (x, y) is f(x, y, inDisc).</summary>
     Private Sub Img(ByVal name As String, ByVal d As Integer(,), ByVal f As Func(Of Integer, Integer, Boolean, Integer))
-        Using bmp As New Bitmap(40, 40)
-            For y As Integer = 0 To 39
-                For x As Integer = 0 To 39
-                    Dim inD As Boolean = False
-                    For k As Integer = 0 To d.GetLength(0) - 1
-                        If (x - d(k, 0)) ^ 2 + (y - d(k, 1)) ^ 2 <= d(k, 2) ^ 2 Then inD = True
-                    Next
-                    Dim g As Integer = f(x, y, inD)
-                    bmp.SetPixel(x, y, Color.FromArgb(g, g, g))
-                Next
-            Next
-            bmp.Save(Path.Combine(dir, name), Imaging.ImageFormat.Png)
-        End Using
+        WriteImage(name, Function(x, y) f(x, y, Enumerable.Range(0, d.GetLength(0)).Any(
+                                               Function(k) (x - d(k, 0)) ^ 2 + (y - d(k, 1)) ^ 2 <= d(k, 2) ^ 2)))
     End Sub
 
     Private Function Prepare() As Data
         Dim d As New Data
-        d.AnalyzeDirectory(dir, False)
+        d.AnalyzeDirectory(Folder, False)
         Assert.True(d.DirectoryIsOk, d.DirectoryStatus)
         d.CreateDefaultIPMs()
         Return d
@@ -59,7 +39,7 @@ Public Class ImageProcessingTests
     End Function
 
     Private Function IM3Files() As String()
-        Return Directory.GetFiles(dir, "*.IM3")
+        Return Directory.GetFiles(Folder, "*.IM3")
     End Function
 
     <Fact>
@@ -106,7 +86,7 @@ Public Class ImageProcessingTests
         Assert.Contains(reports, Function(s) s.Contains(Path.GetFileName(fn)))
         Dim r As New Data
         Assert.True(r.ReadIM3(fn))
-        Assert.Equal(Path.GetFullPath(dir), r.DirImages)
+        Assert.Equal(Path.GetFullPath(Folder), r.DirImages)
         Assert.Equal({"Nuclei"}, r.lCHN.Select(Function(c) c.UsrName))
         Assert.Equal("DAPI", r.lCHN(0).ImgRefName)
         Assert.Equal({"GFP"}, r.lCHN(0).ImgAddName)
@@ -122,7 +102,7 @@ Public Class ImageProcessingTests
                          {r.lCELL(i).FOVID_fk, r.lCELL(i).AreaOC, r.lCELL(i).X, r.lCELL(i).MGV, r.lCELL(i).Circularity, r.lCELL(i).lAddMGV10max(0)})
         Next
         ' A file that is no .IM3 is refused.
-        Assert.False(New Data().ReadIM3(Path.Combine(dir, "001_001_DAPI_SmpA_100.png")))
+        Assert.False(New Data().ReadIM3(Path.Combine(Folder, "001_001_DAPI_SmpA_100.png")))
     End Sub
 
     <Fact>
@@ -186,7 +166,7 @@ Public Class ImageProcessingTests
 
         ' An image that cannot be read is reported and stops the run.
         d.CancelImageProcessing = False
-        File.Delete(Path.Combine(dir, "001_001_DAPI_SmpA_1.png"))
+        File.Delete(Path.Combine(Folder, "001_001_DAPI_SmpA_1.png"))
         Assert.False(d.DoImageProcessing())
         Assert.Contains(reports, Function(s) s.Contains("001_001_DAPI_SmpA_1.png"))
         Assert.Empty(IM3Files)

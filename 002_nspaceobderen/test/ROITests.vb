@@ -1,37 +1,19 @@
 Public Class ROITests
-    Implements IDisposable
+    Inherits TestFolder
 
-    Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "roitest_" + Guid.NewGuid().ToString("N"))
     Private ReadOnly vis As New Visualization
 
     ' An L-shaped polygon: the square 10..30 without its lower right quarter 20..30.
     Private ReadOnly L As Point() = {New Point(10, 10), New Point(30, 10), New Point(30, 20), New Point(20, 20), New Point(20, 30), New Point(10, 30)}
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If Directory.Exists(dir) Then Directory.Delete(dir, True)
-    End Sub
-
-    Private Sub WriteImage(ByVal fn As String, ByVal grey As Func(Of Integer, Integer, Integer))
-        Using bmp As New Bitmap(40, 40)
-            For y = 0 To 39
-                For x = 0 To 39
-                    Dim v As Integer = grey(x, y)
-                    bmp.SetPixel(x, y, Color.FromArgb(v, v, v))
-                Next
-            Next
-            bmp.Save(Path.Combine(dir, fn), Imaging.ImageFormat.Png)
-        End Using
-    End Sub
 
     ''' <summary>
     ''' One sample with FOVs 0 and 1 and two processing channels whose reference images (FOV 0)
     ''' are A: 100 with a 200 block at 15..24, and B: 60 everywhere.
     ''' </summary>
     Private Function MakeData() As Data
-        Directory.CreateDirectory(dir)
         WriteImage("001_001_A_mouse_100.png", Function(x, y) If(x >= 15 And x < 25 And y >= 15 And y < 25, 200, 100))
         WriteImage("001_001_B_mouse_100.png", Function(x, y) 60)
-        Dim d As New Data With {.DirImages = dir}
+        Dim d As New Data With {.DirImages = Folder}
         d.lCHN.Add(New CHN With {.ID = 0, .UsrName = "chA", .FileName = "A", .Color = Color.Red})
         d.lCHN.Add(New CHN With {.ID = 1, .UsrName = "chB", .FileName = "B", .Color = Color.Green})
         d.lSMP.Add(New SMP With {.ID = 0, .Name = "mouse", .strSMPNr = "001", .NrFOVs = 2})
