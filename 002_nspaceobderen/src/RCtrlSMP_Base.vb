@@ -28,6 +28,18 @@ Public MustInherit Class RCtrlSMP_Base
         UpdateUIfromVar()
     End Sub
 
+    ''' <summary>
+    ''' The feature named on the label (the feature controls show it).
+    ''' </summary>
+    Public Property FeatureName As String
+        Get
+            Return lblName.Text
+        End Get
+        Set(value As String)
+            lblName.Text = value
+        End Set
+    End Property
+
     Public Sub UpdateUIfromVar()
         For Each chk As CheckBox In lChk
             chk.Checked = CBool(Me.GetType().GetField(CStr(chk.Tag)).GetValue(Me))

@@ -17,13 +17,4 @@ Public Class RCtrlSMP_Feat
         lblName.Padding = New Padding(12, 0, 0, 0)
     End Sub
 
-    Public Property FeatureName As String
-        Get
-            Return lblName.Text
-        End Get
-        Set(value As String)
-            lblName.Text = value
-        End Set
-    End Property
-
 End Class
