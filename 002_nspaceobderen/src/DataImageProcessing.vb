@@ -248,34 +248,46 @@ Partial Public Class Data
             Next
         Next
 
-        ' The final objects, and the mean grey value of the rest (the background).
-        Dim obj(w - 1, h - 1) As Boolean
-        For Each reg In regions
-            For Each p In reg
-                obj(p Mod w, p \ w) = True
+        ' The final objects (numbered from 1), and the mean grey value of the rest (the background).
+        Dim obj(w - 1, h - 1) As Integer
+        For i As Integer = 0 To regions.Count - 1
+            For Each p In regions(i)
+                obj(p Mod w, p \ w) = i + 1
             Next
         Next
         Dim bgSum As Double, bgN As Integer
         For y As Integer = 0 To h - 1
             For x As Integer = 0 To w - 1
-                If Not obj(x, y) Then bgSum += ref(x, y) : bgN += 1
+                If obj(x, y) = 0 Then bgSum += ref(x, y) : bgN += 1
             Next
         Next
 
-        For Each reg In regions
+        ' Each object's perimeter: the length of its outline through the midpoints of its pixel
+        ' edges (marching squares: every 2x2 window holds a part of the outline of at most one
+        ' object, as the objects are 8-connected regions).
+        Dim per(regions.Count) As Double
+        Dim at As Func(Of Integer, Integer, Integer) = Function(px, py) If(px < 0 OrElse py < 0 OrElse px >= w OrElse py >= h, 0, obj(px, py))
+        For y As Integer = -1 To h - 1
+            For x As Integer = -1 To w - 1
+                Dim q() As Integer = {at(x, y), at(x + 1, y), at(x, y + 1), at(x + 1, y + 1)}
+                Dim k As Integer = q.Count(Function(v) v > 0)
+                If k = 0 Or k = 4 Then Continue For
+                per(q.Max) += If(k <> 2, Math.Sqrt(2) / 2, If((q(0) > 0) = (q(3) > 0), Math.Sqrt(2), 1))
+            Next
+        Next
+
+        For i As Integer = 0 To regions.Count - 1
+            Dim reg As List(Of Integer) = regions(i)
             Dim cl As New CELL With {.ID = lCELL.Count, .CHNID_fk = c, .SMPID_fk = oFOV.SMPID_fk, .FOVID_fk = oFOV.ID}
-            Dim sx As Double = 0, sy As Double = 0, per As Integer = 0
+            Dim sx As Double = 0, sy As Double = 0
             For Each p In reg
-                Dim x As Integer = p Mod w, y As Integer = p \ w
-                sx += x : sy += y
-                If x = 0 OrElse y = 0 OrElse x = w - 1 OrElse y = h - 1 OrElse
-                   Not (obj(x - 1, y) And obj(x + 1, y) And obj(x, y - 1) And obj(x, y + 1)) Then per += 1
+                sx += p Mod w : sy += p \ w
             Next
             cl.X = sx / reg.Count
             cl.Y = sy / reg.Count
             cl.AreaOC = reg.Count
-            cl.PerimeterOC = per
-            cl.Circularity = 4 * Math.PI * reg.Count / (per * per)
+            cl.PerimeterOC = per(i + 1)
+            cl.Circularity = 4 * Math.PI * reg.Count / (per(i + 1) * per(i + 1))
             cl.VolFpx = 4 / 3 * Math.PI * Math.Pow(reg.Count / Math.PI, 1.5)
             cl.MGVbg = If(bgN > 0, bgSum / bgN, 0)
             MeasureGrey(reg, w, ref, cl.MGV, cl.MGV10max, cl.VolZpx)

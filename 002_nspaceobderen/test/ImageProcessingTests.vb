@@ -67,7 +67,7 @@ Public Class ImageProcessingTests
         Assert.Equal(6, d.lCELL.Count)
         For Each cl In d.lCELL
             Assert.InRange(cl.AreaOC, 75, 90)
-            Assert.InRange(cl.Circularity, 0.85, 1.35)
+            Assert.InRange(cl.Circularity, 0.8, 1.0)
             Assert.InRange(cl.MGV, 190, 200)
             Assert.Equal(200, cl.MGV10max)
             Assert.InRange(cl.MGVbg, 20, 23)
