@@ -26,6 +26,8 @@ Public Class frmStart
             If System.IO.File.Exists(strFileName) = True Then
                 StartFFN = strFileName
                 txtValidation.Text += vbNewLine + Date.Now.ToString + " Load Metadata: " + Path.GetFileName(strFileName)
+                ' An open analysis window is closed, so that the new window reads the file just chosen.
+                frmAnalyzeIM.Close()
                 frmAnalyzeIM.Show()
             End If
         End If
@@ -124,7 +126,7 @@ Public Class frmStart
             End With
             ' Replaces the log, so earlier entries are lost.
             txtValidation.Text = "Starting file conversion on: "
-            txtValidation.AppendText(mypath)
+            txtValidation.AppendText(mypath + vbNewLine)
 
             Dim strFolder As String = mypath
             Dim strFilter As String = "*.*"
