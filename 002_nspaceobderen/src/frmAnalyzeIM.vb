@@ -39,10 +39,10 @@ Public Class frmAnalyzeIM
         myReport.CreateListsOfControlsSMP(myData.lCHN, tabSMPReport)
         myReport.CreateListsOfControlsCELL(myData.lCHN, myData.lSMP, tabCellReport)
 
-        Dim msg As String = myData.ApplyDefinitions()
+        myData.ApplyDefinitions()
         txtResult.Text = "Images: " + myData.DirImages + vbNewLine +
             CStr(myData.lSMP.Count) + " samples, " + CStr(myData.lFOV.Count) + " FOVs, " + CStr(myData.lCELL.Count) + " objects" + vbNewLine +
-            If(msg = "", Counts(), "A stored definition is rejected: " + msg)
+            Counts()
     End Sub
 
     Private Sub lbCHN_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lbCHN.SelectedIndexChanged
