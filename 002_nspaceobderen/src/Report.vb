@@ -456,7 +456,7 @@ Public Class Report
                 chkS = chkS + 1
 
                 If flgReportShowMarks Then
-                    Dim gp As New System.Drawing.Drawing2D.GraphicsPath
+                    Using gp As New System.Drawing.Drawing2D.GraphicsPath
                     gp.AddPolygon(lROI(kROI).P)
                     For kMark = 0 To lMark.Count - 1
                         ' A mark counts for an ROI only when it lies in the same FOV and inside
@@ -473,6 +473,7 @@ Public Class Report
                             Next
                         End If
                     Next
+                    End Using
                 End If
 
                 For kCHN = 0 To lRepROI.Count - 1
@@ -606,9 +607,9 @@ Public Class Report
         RepHeaderAdd(L1, L2, "ROI", "Area", DL)
         RepHeaderAdd(L1, L2, "ROI", "Perimeter", DL)
         ' The ROI_MGV headers follow the first ROI's MGV count and are labelled through lCHN at
-        ' the same position. lROI must therefore hold at least one entry, and every printed ROI
+        ' the same position; with no ROI there are no rows and no such headers. Every printed ROI
         ' must have that same MGV count, or the header and the rows shift.
-        For kx = 0 To lROI(0).MGV.Count - 1
+        For kx = 0 To If(lROI.Count = 0, 0, lROI(0).MGV.Count) - 1
             RepHeaderAdd(L1, L2, lCHN(kx).UsrName, "ROI_MGV", DL)
             RepHeaderAdd(L1, L2, lCHN(kx).UsrName, "ROI_GVp90", DL)
         Next
@@ -1594,8 +1595,9 @@ Public Class Report
             _Sum = _Av
             _Av = _Av / NR
             ' This is the one-pass form of the sample variance: (sum of squares -
-            ' n*mean*mean)/(n-1), followed by the square root.
-            _SUM2 = Math.Sqrt((_SUM2 - NR * _Av * _Av) / (NR - 1))
+            ' n*mean*mean)/(n-1), followed by the square root. Rounding can leave it just below 0 for
+            ' near-equal values, so it is taken as at least 0.
+            _SUM2 = Math.Sqrt(Math.Max(0, (_SUM2 - NR * _Av * _Av) / (NR - 1)))
 
             _Mean = _Av
             _SD = _SUM2

@@ -31,7 +31,7 @@ Public Class frmCreateIM
 
         Try
             ' The first channel, sample and FOV are shown initially. An empty list makes Item(0)
-            ' throw, and the empty Catch then skips tree building and display entirely.
+            ' throw, and the Catch then shows the error and skips tree building and display.
             _selCHN = myData.lCHN.Item(0)
             _selSMP = myData.lSMP.Item(0)
             _selFOV = myData.lFOV.Item(0)
@@ -43,7 +43,8 @@ Public Class frmCreateIM
             ShowSelectedImage()
 
             Me.Text = myData.DirImages
-        Catch
+        Catch ex As Exception
+            MsgBox("The sample tree or the first image could not be shown: " & ex.Message)
         End Try
     End Sub
 
@@ -168,8 +169,11 @@ Public Class frmCreateIM
         If File.Exists(DirFN) Then
             Try
                 ' Image.FromFile keeps the file locked while the Image lives; this is why
-                ' MoveFilesAndReload clears pbSort before moving files.
+                ' the previous image is disposed here and MoveFilesAndReload disposes pbSort's
+                ' image before moving files.
+                Dim oldImage As Image = pbSort.Image
                 pbSort.Image = Image.FromFile(DirFN)
+                If oldImage IsNot Nothing Then oldImage.Dispose()
             Catch ex As Exception
                 MsgBox(DirFN & " is not a valid image. get rid of it! (" & ex.ToString & ")")
                 ' On a load failure the status line keeps describing the previous image.
@@ -659,6 +663,7 @@ Public Class frmCreateIM
             lbCHNs.Items.Clear()
 
             '   close image 
+            If pbSort.Image IsNot Nothing Then pbSort.Image.Dispose()
             pbSort.Image = Nothing
 
             ' give Windows the chance to finish work (and possibly event free some handles before any attempt to remove folders is started)

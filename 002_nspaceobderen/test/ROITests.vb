@@ -98,6 +98,10 @@ Public Class ROITests
         Assert.Equal("300", Cell(s, 0, "r1", "ROI", "Area"))
         Assert.Null(Cell(s, 0, "r2", "ROI", "Area"))
         Assert.Contains("You have drawn 2 ROIs. 1 of them are active.", s)
+
+        ' Before the first ROI is drawn, the report has its headers and no rows.
+        rep.CreateROIReport(d, d.lCHN, d.lCELL, d.lSMP, d.lFOV, New List(Of ROI), lMark, lMarker)
+        Assert.Contains("You have drawn 0 ROIs. 0 of them are active.", rep.strRoiReport)
     End Sub
 
     <Fact>
