@@ -161,7 +161,7 @@ Public Class Report
     ''' A tab separates every field. CStr formats numbers with the current culture, so a decimal
     ''' comma does not collide with the delimiter.
     ''' </summary>
-    Dim DL As String = Chr(9)
+    Dim DL As String = vbTab
     Private Function CreateTopHeader(ByRef IMD As Data, ByVal lfov As List(Of FOV), ByVal lchn As List(Of CHN)) As String
 
         ' Starting from Nothing works because VB string concatenation treats Nothing as an empty
@@ -530,13 +530,13 @@ Public Class Report
                         _MGVaddSS(kf) = New List(Of Single)
                         _MGVaddp90(kf) = New List(Of Single)
                         _MGVaddp90SS(kf) = New List(Of Single)
-                        For kcsgf = 0 To _CELL_set.Count - 1
-                            _MGVadd(kf).Add(_CELL_set(kcsgf).lAddMGV(kf))
-                            _MGVaddp90(kf).Add(_CELL_set(kcsgf).lAddMGV10max(kf))
+                        For kCell = 0 To _CELL_set.Count - 1
+                            _MGVadd(kf).Add(_CELL_set(kCell).lAddMGV(kf))
+                            _MGVaddp90(kf).Add(_CELL_set(kCell).lAddMGV10max(kf))
                         Next
-                        For kcsgf = 0 To _CELL_subset.Count - 1
-                            _MGVaddSS(kf).Add(_CELL_subset(kcsgf).lAddMGV(kf))
-                            _MGVaddp90SS(kf).Add(_CELL_subset(kcsgf).lAddMGV10max(kf))
+                        For kCell = 0 To _CELL_subset.Count - 1
+                            _MGVaddSS(kf).Add(_CELL_subset(kCell).lAddMGV(kf))
+                            _MGVaddp90SS(kf).Add(_CELL_subset(kCell).lAddMGV10max(kf))
                         Next
                     Next
 
@@ -1046,13 +1046,13 @@ Public Class Report
                             _MGVaddSS(kf) = New List(Of Single)
                             _MGVaddp90(kf) = New List(Of Single)
                             _MGVaddp90SS(kf) = New List(Of Single)
-                            For kcsgf = 0 To _CELL_set.Count - 1
-                                _MGVadd(kf).Add(_CELL_set(kcsgf).lAddMGV(kf))
-                                _MGVaddp90(kf).Add(_CELL_set(kcsgf).lAddMGV10max(kf))
+                            For kCell = 0 To _CELL_set.Count - 1
+                                _MGVadd(kf).Add(_CELL_set(kCell).lAddMGV(kf))
+                                _MGVaddp90(kf).Add(_CELL_set(kCell).lAddMGV10max(kf))
                             Next
-                            For kcsgf = 0 To _CELL_subset.Count - 1
-                                _MGVaddSS(kf).Add(_CELL_subset(kcsgf).lAddMGV(kf))
-                                _MGVaddp90SS(kf).Add(_CELL_subset(kcsgf).lAddMGV10max(kf))
+                            For kCell = 0 To _CELL_subset.Count - 1
+                                _MGVaddSS(kf).Add(_CELL_subset(kCell).lAddMGV(kf))
+                                _MGVaddp90SS(kf).Add(_CELL_subset(kCell).lAddMGV10max(kf))
                             Next
                         Next
 
@@ -1165,13 +1165,13 @@ Public Class Report
                             _MGVaddSS(kf) = New List(Of Single)
                             _MGVaddp90(kf) = New List(Of Single)
                             _MGVaddp90SS(kf) = New List(Of Single)
-                            For kcsgf = 0 To _CELL_set.Count - 1
-                                _MGVadd(kf).Add(_CELL_set(kcsgf).lAddMGV(kf))
-                                _MGVaddp90(kf).Add(_CELL_set(kcsgf).lAddMGV10max(kf))
+                            For kCell = 0 To _CELL_set.Count - 1
+                                _MGVadd(kf).Add(_CELL_set(kCell).lAddMGV(kf))
+                                _MGVaddp90(kf).Add(_CELL_set(kCell).lAddMGV10max(kf))
                             Next
-                            For kcsgf = 0 To _CELL_subset.Count - 1
-                                _MGVaddSS(kf).Add(_CELL_subset(kcsgf).lAddMGV(kf))
-                                _MGVaddp90SS(kf).Add(_CELL_subset(kcsgf).lAddMGV10max(kf))
+                            For kCell = 0 To _CELL_subset.Count - 1
+                                _MGVaddSS(kf).Add(_CELL_subset(kCell).lAddMGV(kf))
+                                _MGVaddp90SS(kf).Add(_CELL_subset(kCell).lAddMGV10max(kf))
                             Next
                         Next
 
@@ -1631,12 +1631,12 @@ Public Class Report
         Dim lbCellRepFEAT As ListBox = TabCell.Controls.Find("lbCellRepFEAT", False).First
         Dim lbCellRepCHN As ListBox = TabCell.Controls.Find("lbCellRepCHN", False).First
 
-        Dim kCHN As Integer
+        Dim kSMP As Integer
 
         ' The samples go in lSMP order, so a selected index equals the sample's position.
         lbCellRepSMP.Items.Clear()
-        For kCHN = 0 To lSMP.Count - 1
-            lbCellRepSMP.Items.Add(lSMP(kCHN).Name)
+        For kSMP = 0 To lSMP.Count - 1
+            lbCellRepSMP.Items.Add(lSMP(kSMP).Name)
         Next
         lbCellRepSMP.SelectedIndex = 0
 
@@ -1673,8 +1673,8 @@ Public Class Report
         'Create the list of control for each channel added
         Dim kCHN As Integer
         Dim kadd As Integer
-        Dim _hy As Integer = 16
-        Dim _hymgvfader As Integer = 26
+        Dim _rowHeight As Integer = 16
+        Dim _addRowHeight As Integer = 26
 
         Dim _rCtrlSMP_C As RCtrlSMP_CHN
         Dim _rCtrlSMP_CF As RCtrlSMP_Feat
@@ -1689,7 +1689,7 @@ Public Class Report
             ' Each plain row takes 16 px, each added-image row 26 px, and a 16 px gap follows each
             ' channel. Example: a channel with two added images spans 7*16 + 2*26 + 16 = 180 px,
             ' so the next channel starts 180 px lower.
-            cListH = cListH + _hy
+            cListH = cListH + _rowHeight
             lCtrlROI_C.Add(_rCtrlSMP_C)
 
             _rCtrlSMP_CF = New RCtrlSMP_Feat
@@ -1699,7 +1699,7 @@ Public Class Report
             _rCtrlSMP_CF.FeatureName = "Area"
             _rCtrlSMP_CF.Top = cListH
             _rCtrlSMP_CF.Left = 0
-            cListH = cListH + _hy
+            cListH = cListH + _rowHeight
             lCtrlROI_CF.Add(_rCtrlSMP_CF)
 
             _rCtrlSMP_CF = New RCtrlSMP_Feat
@@ -1707,7 +1707,7 @@ Public Class Report
             _rCtrlSMP_CF.FeatureName = "VolZ"
             _rCtrlSMP_CF.Top = cListH
             _rCtrlSMP_CF.Left = 0
-            cListH = cListH + _hy
+            cListH = cListH + _rowHeight
             lCtrlROI_CF.Add(_rCtrlSMP_CF)
 
             _rCtrlSMP_CF = New RCtrlSMP_Feat
@@ -1715,7 +1715,7 @@ Public Class Report
             _rCtrlSMP_CF.FeatureName = "VolF"
             _rCtrlSMP_CF.Top = cListH
             _rCtrlSMP_CF.Left = 0
-            cListH = cListH + _hy
+            cListH = cListH + _rowHeight
             lCtrlROI_CF.Add(_rCtrlSMP_CF)
 
             _rCtrlSMP_CF = New RCtrlSMP_Feat
@@ -1723,7 +1723,7 @@ Public Class Report
             _rCtrlSMP_CF.FeatureName = "MGV"
             _rCtrlSMP_CF.Top = cListH
             _rCtrlSMP_CF.Left = 0
-            cListH = cListH + _hy
+            cListH = cListH + _rowHeight
             lCtrlROI_CF.Add(_rCtrlSMP_CF)
 
 
@@ -1732,7 +1732,7 @@ Public Class Report
             _rCtrlSMP_CF.FeatureName = "MGVb"
             _rCtrlSMP_CF.Top = cListH
             _rCtrlSMP_CF.Left = 0
-            cListH = cListH + _hy
+            cListH = cListH + _rowHeight
             lCtrlROI_CF.Add(_rCtrlSMP_CF)
 
             _rCtrlSMP_CF = New RCtrlSMP_Feat
@@ -1740,7 +1740,7 @@ Public Class Report
             _rCtrlSMP_CF.FeatureName = "MGVp90"
             _rCtrlSMP_CF.Top = cListH
             _rCtrlSMP_CF.Left = 0
-            cListH = cListH + _hy
+            cListH = cListH + _rowHeight
             lCtrlROI_CF.Add(_rCtrlSMP_CF)
 
             For kadd = 0 To lCHN(kCHN).ImgAddName.Count - 1
@@ -1751,11 +1751,11 @@ Public Class Report
                 _rCtrlSMP_CFA.FeatureName = "Intensity on " + lCHN(kCHN).ImgAddName(kadd)
                 _rCtrlSMP_CFA.Top = cListH
                 _rCtrlSMP_CFA.Left = 0
-                cListH = cListH + _hymgvfader
+                cListH = cListH + _addRowHeight
                 lCtrlROI_CFA.Add(_rCtrlSMP_CFA)
             Next
 
-            cListH = cListH + _hy
+            cListH = cListH + _rowHeight
 
         Next
 
@@ -1791,8 +1791,8 @@ Public Class Report
         'Create the list of control for each channel added
         Dim kCHN As Integer
         Dim kadd As Integer
-        Dim _hy As Integer = 16
-        Dim _hymgvfader As Integer = 26
+        Dim _rowHeight As Integer = 16
+        Dim _addRowHeight As Integer = 26
 
         Dim _rCtrlSMP_C As RCtrlSMP_CHN
         Dim _rCtrlSMP_CF As RCtrlSMP_Feat
@@ -1804,7 +1804,7 @@ Public Class Report
             _rCtrlSMP_C.ChannelName = lCHN(kCHN).UsrName
             _rCtrlSMP_C.Top = cListH
             _rCtrlSMP_C.Left = 0
-            cListH = cListH + _hy
+            cListH = cListH + _rowHeight
             lCtrlSMP_C.Add(_rCtrlSMP_C)
 
             _rCtrlSMP_CF = New RCtrlSMP_Feat
@@ -1813,7 +1813,7 @@ Public Class Report
             _rCtrlSMP_CF.FeatureName = "Area"
             _rCtrlSMP_CF.Top = cListH
             _rCtrlSMP_CF.Left = 0
-            cListH = cListH + _hy
+            cListH = cListH + _rowHeight
             lCtrlSMP_CF.Add(_rCtrlSMP_CF)
 
             _rCtrlSMP_CF = New RCtrlSMP_Feat
@@ -1821,7 +1821,7 @@ Public Class Report
             _rCtrlSMP_CF.FeatureName = "VolZ"
             _rCtrlSMP_CF.Top = cListH
             _rCtrlSMP_CF.Left = 0
-            cListH = cListH + _hy
+            cListH = cListH + _rowHeight
             lCtrlSMP_CF.Add(_rCtrlSMP_CF)
 
             _rCtrlSMP_CF = New RCtrlSMP_Feat
@@ -1829,7 +1829,7 @@ Public Class Report
             _rCtrlSMP_CF.FeatureName = "VolF"
             _rCtrlSMP_CF.Top = cListH
             _rCtrlSMP_CF.Left = 0
-            cListH = cListH + _hy
+            cListH = cListH + _rowHeight
             lCtrlSMP_CF.Add(_rCtrlSMP_CF)
 
             _rCtrlSMP_CF = New RCtrlSMP_Feat
@@ -1837,7 +1837,7 @@ Public Class Report
             _rCtrlSMP_CF.FeatureName = "MGV"
             _rCtrlSMP_CF.Top = cListH
             _rCtrlSMP_CF.Left = 0
-            cListH = cListH + _hy
+            cListH = cListH + _rowHeight
             lCtrlSMP_CF.Add(_rCtrlSMP_CF)
 
 
@@ -1846,7 +1846,7 @@ Public Class Report
             _rCtrlSMP_CF.FeatureName = "MGVb"
             _rCtrlSMP_CF.Top = cListH
             _rCtrlSMP_CF.Left = 0
-            cListH = cListH + _hy
+            cListH = cListH + _rowHeight
             lCtrlSMP_CF.Add(_rCtrlSMP_CF)
 
             _rCtrlSMP_CF = New RCtrlSMP_Feat
@@ -1854,7 +1854,7 @@ Public Class Report
             _rCtrlSMP_CF.FeatureName = "MGVp90"
             _rCtrlSMP_CF.Top = cListH
             _rCtrlSMP_CF.Left = 0
-            cListH = cListH + _hy
+            cListH = cListH + _rowHeight
             lCtrlSMP_CF.Add(_rCtrlSMP_CF)
 
             For kadd = 0 To lCHN(kCHN).ImgAddName.Count - 1
@@ -1863,11 +1863,11 @@ Public Class Report
                 _rCtrlSMP_CFA.FeatureName = "Intensity on " + lCHN(kCHN).ImgAddName(kadd)
                 _rCtrlSMP_CFA.Top = cListH
                 _rCtrlSMP_CFA.Left = 0
-                cListH = cListH + _hymgvfader
+                cListH = cListH + _addRowHeight
                 lCtrlSMP_CFA.Add(_rCtrlSMP_CFA)
             Next
 
-            cListH = cListH + _hy
+            cListH = cListH + _rowHeight
 
         Next
 
