@@ -203,10 +203,10 @@ Public Class frmCreateIM
                 Dim strText As String
                 ' QC values are rounded to whole numbers with Math.Round's default to-even rule,
                 ' e.g. 123.6 gives 124 and 122.5 gives 122.
-                strText = " --- MGV: " & Math.Round(CDbl(_selFOV.QCpara(_selCHN.ID).MGV), 0).ToString
-                strText = strText & " - MGVmin: " & Math.Round(CDbl(_selFOV.QCpara(_selCHN.ID).MGVmin), 0).ToString
-                strText = strText & " - MGVmax: " & Math.Round(CDbl(_selFOV.QCpara(_selCHN.ID).MGVmax), 0).ToString
-                strText = strText & " - contrast: " & Math.Round(CDbl(_selFOV.QCpara(_selCHN.ID).Contrast), 0).ToString
+                strText = " --- MGV: " & Math.Round(_selFOV.QCpara(_selCHN.ID).MGV, 0).ToString
+                strText = strText & " - MGVmin: " & Math.Round(_selFOV.QCpara(_selCHN.ID).MGVmin, 0).ToString
+                strText = strText & " - MGVmax: " & Math.Round(_selFOV.QCpara(_selCHN.ID).MGVmax, 0).ToString
+                strText = strText & " - contrast: " & Math.Round(_selFOV.QCpara(_selCHN.ID).Contrast, 0).ToString
                 txtStatus.Text &= strText
             End If
         End If
@@ -279,7 +279,7 @@ Public Class frmCreateIM
 
             ' --- populate listboxes for image processing methods
             For i = 0 To myData.lIPM.Count - 1
-                ' lbMethod mirrors lIPM order; SelectChannel uses its SelectedIndex as the lIPM
+                ' lbMethod mirrors lIPM order; SelectMethod uses its SelectedIndex as the lIPM
                 ' index.
                 lbMethod.Items.Add(myData.lIPM.Item(i).IPM_Name)
             Next
@@ -292,7 +292,7 @@ Public Class frmCreateIM
 
             ' --- select defaulte image processing method
             lbMethod.SelectedIndex = 0
-            SelectChannel()
+            SelectMethod()
 
         Catch
             ' Any failure above ends here, e.g. an empty lCHN makes lbRefImg.SelectedIndex = 0
@@ -680,7 +680,7 @@ Public Class frmCreateIM
                     System.IO.File.Copy(MoveFromList.Item(CountMove), MoveToList.Item(CountMove))
                     System.IO.File.Delete(MoveFromList.Item(CountMove))
                 Catch ex As Exception
-                    MsgBox("Could not copy file ..." & vbNewLine & If(ex.InnerException IsNot Nothing, ex.InnerException.ToString(), "") & vbNewLine & ex.Message.ToString())
+                    MsgBox("Could not copy file ..." & vbNewLine & If(ex.InnerException IsNot Nothing, ex.InnerException.ToString(), "") & vbNewLine & ex.Message)
                 End Try
             Next
 
@@ -973,10 +973,10 @@ Public Class frmCreateIM
     End Sub
 
     Private Sub lbMethod_Click(sender As Object, e As EventArgs) Handles lbMethod.Click
-        SelectChannel()
+        SelectMethod()
     End Sub
 
-    Private Sub SelectChannel()
+    Private Sub SelectMethod()
 
         ' only update if an correct Id is given
         If lbMethod.SelectedIndex < 0 Then
@@ -1084,17 +1084,17 @@ Public Class frmCreateIM
         ' again, and the colour keeps those nested calls from repeating the check. The colour is
         ' reset at the end.
         If TabControl.SelectedIndex = 2 And TabControl.TabPages.Item(1).BackColor <> Color.Yellow Then
-            Dim smwd, samd As Boolean
+            Dim flgSamplesDeselected, flgFOVsDeselected As Boolean
             ' VB sizes arrays by upper bound, so this has one slot more than there are sample
             ' nodes; that last slot stays Nothing.
             Dim DeselectedSamples(tvSMPs.GetNodeCount(False)) As String
             ' --- move unselect samples
             ' verify that samples are moved
-            smwd = False
-            samd = False
+            flgSamplesDeselected = False
+            flgFOVsDeselected = False
             For i As Integer = 0 To tvSMPs.GetNodeCount(False) - 1
                 If tvSMPs.Nodes(i).Checked = False Then
-                    smwd = True
+                    flgSamplesDeselected = True
                     ' Only the first three characters of the node text are kept. That text starts
                     ' with "strSMPNr: " as built in tvSMPs_AfterCheck, so for "012: A (3/5)" the
                     ' key is "012". Matching below depends on samples being distinguishable by
@@ -1110,7 +1110,7 @@ Public Class frmCreateIM
                     If tvSMPs.Nodes(i).Nodes(j).Checked = False Then
                         ' Set if any FOV node is unchecked, including FOVs under unchecked
                         ' samples.
-                        samd = True
+                        flgFOVsDeselected = True
                     End If
                 Next
             Next
@@ -1118,7 +1118,7 @@ Public Class frmCreateIM
 
             TabControl.SelectTab(1)
             TabControl.SelectedTab.BackColor = Color.Yellow
-            If samd = True And smwd = True Then
+            If flgFOVsDeselected = True And flgSamplesDeselected = True Then
                 If MsgBox("Some FOVs and Samples have been deselected." & vbNewLine &
                    "It is strongly recommended to apply the 'Move Image Files' functions on the deselected Samples and FOVs before you start the calculation!" & vbNewLine & vbNewLine &
                    "Do you want to apply the 'Move deselected FOVs to ...' and the 'Move deselected samples (with all FOVs) to ...' functions now?", vbYesNo) = MsgBoxResult.Yes Then
@@ -1149,7 +1149,7 @@ Public Class frmCreateIM
                 End If
             End If
 
-            If samd = True And smwd = False Then
+            If flgFOVsDeselected = True And flgSamplesDeselected = False Then
                 If MsgBox("Some FOVs have been deselected." & vbNewLine &
     "It is strongly recommended to apply a 'Move Image Files' function on the deselected FOVs before you start the calculation!" & vbNewLine & vbNewLine &
     "Do you want to apply the 'Move deselected FOVs to ...' function now?", vbYesNo) = MsgBoxResult.Yes Then
@@ -1160,7 +1160,7 @@ Public Class frmCreateIM
                 End If
             End If
 
-            If samd = False And smwd = True Then
+            If flgFOVsDeselected = False And flgSamplesDeselected = True Then
                 If MsgBox("Some Samples have been deselected." & vbNewLine &
     "It is strongly recommended to apply a 'Move Image Files' function on the deselected Samples before you start the calculation!" & vbNewLine & vbNewLine &
     "Do you want to apply the 'Move deselected samples (with all FOVs) to ...' function now?", vbYesNo) = MsgBoxResult.Yes Then
