@@ -19,8 +19,8 @@ Partial Public Class Data
         lIPM.Add(New ImageProcessingMethod With {
             .IPM_Name = "Dynamic threshold", .IPM_color = Color.Lime, .Preset = True,
             .IPM_Description = "Objects on an uneven background: grey value above the local mean (51 px) plus an offset.",
-            .Pre_Lowpass = True, .Seg_ThresholdFixed = False, .Seg_ThresholdDyanmic = True,
-            .Seg_ThresholdDynamicKernelSize = 51, .Seg_ThersholdDynamicOffset = 10,
+            .Pre_Lowpass = True, .Seg_ThresholdFixed = False, .Seg_ThresholdDynamic = True,
+            .Seg_ThresholdDynamicKernelSize = 51, .Seg_ThresholdDynamicOffset = 10,
             .Post_FillHoles = True,
             .Post_RemoveRegions = True, .Post_RemoveRegionsMin = 10, .Post_RemoveRegionsMax = 100000})
         lIPM.Add(New ImageProcessingMethod With {
@@ -118,15 +118,15 @@ Partial Public Class Data
             Next
         End If
         Dim loc As Single(,) = Nothing
-        If m.Seg_ThresholdDyanmic Then loc = MeanFilter(g, m.Seg_ThresholdDynamicKernelSize)
+        If m.Seg_ThresholdDynamic Then loc = MeanFilter(g, m.Seg_ThresholdDynamicKernelSize)
 
         Dim mask(w - 1, h - 1) As Boolean
         For y As Integer = 0 To h - 1
             For x As Integer = 0 To w - 1
                 If bin IsNot Nothing Then
                     mask(x, y) = bin(x, y) > 127
-                ElseIf m.Seg_ThresholdDyanmic Then
-                    mask(x, y) = g(x, y) > loc(x, y) + m.Seg_ThersholdDynamicOffset
+                ElseIf m.Seg_ThresholdDynamic Then
+                    mask(x, y) = g(x, y) > loc(x, y) + m.Seg_ThresholdDynamicOffset
                 Else
                     mask(x, y) = g(x, y) > m.Seg_ThresholdFixedOffset
                 End If
@@ -347,8 +347,8 @@ Partial Public Class Data
                 With ch.Method
                     sw.WriteLine(Rec("IPM", .IPM_Name, .IPM_UserName, .IPM_Description, .IPM_color.ToArgb, .Preset,
                                      .Pre_Invert, .Pre_Lowpass, .Pre_LowpassIterations, .Pre_LowpassKernelSize,
-                                     .Seg_ThresholdFixed, .Seg_ThresholdFixedOffset, .Seg_ThresholdDyanmic,
-                                     .Seg_ThresholdDynamicKernelSize, .Seg_ThersholdDynamicOffset, .Seg_UseBinaryMaskImage,
+                                     .Seg_ThresholdFixed, .Seg_ThresholdFixedOffset, .Seg_ThresholdDynamic,
+                                     .Seg_ThresholdDynamicKernelSize, .Seg_ThresholdDynamicOffset, .Seg_UseBinaryMaskImage,
                                      .Post_Closing, .Post_ClosingIterations, .Post_Open, .Post_OpenIterations,
                                      .Post_Dilate, .Post_DilateIterations, .Post_FillHoles,
                                      .Post_RemoveRegions, .Post_RemoveRegionsMin, .Post_RemoveRegionsMax))
@@ -406,8 +406,8 @@ Partial Public Class Data
                             .Preset = v(5) = "1" : .Pre_Invert = v(6) = "1" : .Pre_Lowpass = v(7) = "1"
                             .Pre_LowpassIterations = CInt(v(8)) : .Pre_LowpassKernelSize = CInt(v(9))
                             .Seg_ThresholdFixed = v(10) = "1" : .Seg_ThresholdFixedOffset = CInt(v(11))
-                            .Seg_ThresholdDyanmic = v(12) = "1" : .Seg_ThresholdDynamicKernelSize = CInt(v(13))
-                            .Seg_ThersholdDynamicOffset = CInt(v(14)) : .Seg_UseBinaryMaskImage = v(15) = "1"
+                            .Seg_ThresholdDynamic = v(12) = "1" : .Seg_ThresholdDynamicKernelSize = CInt(v(13))
+                            .Seg_ThresholdDynamicOffset = CInt(v(14)) : .Seg_UseBinaryMaskImage = v(15) = "1"
                             .Post_Closing = v(16) = "1" : .Post_ClosingIterations = CInt(v(17))
                             .Post_Open = v(18) = "1" : .Post_OpenIterations = CInt(v(19))
                             .Post_Dilate = v(20) = "1" : .Post_DilateIterations = CInt(v(21)) : .Post_FillHoles = v(22) = "1"

@@ -16,9 +16,9 @@ Public Class ImageProcessingMethod
 
     Public Seg_ThresholdFixed As Boolean = True
     Public Seg_ThresholdFixedOffset As Integer = 128
-    Public Seg_ThresholdDyanmic As Boolean
+    Public Seg_ThresholdDynamic As Boolean
     Public Seg_ThresholdDynamicKernelSize As Integer = 3
-    Public Seg_ThersholdDynamicOffset As Integer
+    Public Seg_ThresholdDynamicOffset As Integer
     Public Seg_UseBinaryMaskImage As Boolean
 
     Public Post_Closing As Boolean

@@ -68,7 +68,7 @@ Partial Class frmCreateIM
         Me.Label9 = New System.Windows.Forms.Label()
         Me.numDynamicThresholdKernelSize = New System.Windows.Forms.NumericUpDown()
         Me.optDynamicThreshold = New System.Windows.Forms.RadioButton()
-        Me.optFixedThershold = New System.Windows.Forms.RadioButton()
+        Me.optFixedThreshold = New System.Windows.Forms.RadioButton()
         Me.Label10 = New System.Windows.Forms.Label()
         Me.GroupBoxPreprocessing = New System.Windows.Forms.GroupBox()
         Me.Label15 = New System.Windows.Forms.Label()
@@ -476,7 +476,7 @@ Partial Class frmCreateIM
         Me.GroupBoxSegmentation.Controls.Add(Me.Label9)
         Me.GroupBoxSegmentation.Controls.Add(Me.numDynamicThresholdKernelSize)
         Me.GroupBoxSegmentation.Controls.Add(Me.optDynamicThreshold)
-        Me.GroupBoxSegmentation.Controls.Add(Me.optFixedThershold)
+        Me.GroupBoxSegmentation.Controls.Add(Me.optFixedThreshold)
         Me.GroupBoxSegmentation.Controls.Add(Me.Label10)
         Me.GroupBoxSegmentation.Location = New System.Drawing.Point(169, 296)
         Me.GroupBoxSegmentation.Name = "GroupBoxSegmentation"
@@ -641,17 +641,17 @@ Partial Class frmCreateIM
         Me.ToolTip.SetToolTip(Me.optDynamicThreshold, resources.GetString("optDynamicThreshold.ToolTip"))
         Me.optDynamicThreshold.UseVisualStyleBackColor = True
         '
-        'optFixedThershold
+        'optFixedThreshold
         '
-        Me.optFixedThershold.AutoSize = True
-        Me.optFixedThershold.Location = New System.Drawing.Point(26, 24)
-        Me.optFixedThershold.Name = "optFixedThershold"
-        Me.optFixedThershold.Size = New System.Drawing.Size(96, 17)
-        Me.optFixedThershold.TabIndex = 5
-        Me.optFixedThershold.Text = "Fixed threshold"
-        Me.ToolTip.SetToolTip(Me.optFixedThershold, "A pixel intensity below the threshold will be considerd as background a pixel abov" & _
+        Me.optFixedThreshold.AutoSize = True
+        Me.optFixedThreshold.Location = New System.Drawing.Point(26, 24)
+        Me.optFixedThreshold.Name = "optFixedThreshold"
+        Me.optFixedThreshold.Size = New System.Drawing.Size(96, 17)
+        Me.optFixedThreshold.TabIndex = 5
+        Me.optFixedThreshold.Text = "Fixed threshold"
+        Me.ToolTip.SetToolTip(Me.optFixedThreshold, "A pixel intensity below the threshold will be considerd as background a pixel abov" & _
         "e the threshold as signal (cell).")
-        Me.optFixedThershold.UseVisualStyleBackColor = True
+        Me.optFixedThreshold.UseVisualStyleBackColor = True
         '
         'Label10
         '
@@ -1272,7 +1272,7 @@ Partial Class frmCreateIM
     Friend WithEvents Label9 As System.Windows.Forms.Label
     Friend WithEvents numDynamicThresholdKernelSize As System.Windows.Forms.NumericUpDown
     Friend WithEvents optDynamicThreshold As System.Windows.Forms.RadioButton
-    Friend WithEvents optFixedThershold As System.Windows.Forms.RadioButton
+    Friend WithEvents optFixedThreshold As System.Windows.Forms.RadioButton
     Friend WithEvents Label10 As System.Windows.Forms.Label
     Friend WithEvents GroupBoxPreprocessing As System.Windows.Forms.GroupBox
     Friend WithEvents Label15 As System.Windows.Forms.Label

@@ -836,10 +836,10 @@ Public Class frmCreateIM
         IPM.Pre_LowpassKernelSize = numLowpassKernelSize.Value
         ' Every method written from the form is marked Preset and has its description cleared.
         IPM.Preset = True
-        IPM.Seg_ThersholdDynamicOffset = numDynamicThresholdOffset.Value
-        IPM.Seg_ThresholdDyanmic = optDynamicThreshold.Checked
+        IPM.Seg_ThresholdDynamicOffset = numDynamicThresholdOffset.Value
+        IPM.Seg_ThresholdDynamic = optDynamicThreshold.Checked
         IPM.Seg_ThresholdDynamicKernelSize = numDynamicThresholdKernelSize.Value
-        IPM.Seg_ThresholdFixed = optFixedThershold.Checked
+        IPM.Seg_ThresholdFixed = optFixedThreshold.Checked
         IPM.Seg_ThresholdFixedOffset = numFixedThresholdLevel.Value
         IPM.Seg_UseBinaryMaskImage = cbUseBinaryImage.Checked
 
@@ -872,10 +872,10 @@ Public Class frmCreateIM
         chkLowpass.Checked = IPM.Pre_Lowpass
         numLowpassIterations.Value = IPM.Pre_LowpassIterations
         numLowpassKernelSize.Value = IPM.Pre_LowpassKernelSize
-        numDynamicThresholdOffset.Value = IPM.Seg_ThersholdDynamicOffset
-        optDynamicThreshold.Checked = IPM.Seg_ThresholdDyanmic
+        numDynamicThresholdOffset.Value = IPM.Seg_ThresholdDynamicOffset
+        optDynamicThreshold.Checked = IPM.Seg_ThresholdDynamic
         numDynamicThresholdKernelSize.Value = IPM.Seg_ThresholdDynamicKernelSize
-        optFixedThershold.Checked = IPM.Seg_ThresholdFixed
+        optFixedThreshold.Checked = IPM.Seg_ThresholdFixed
         numFixedThresholdLevel.Value = IPM.Seg_ThresholdFixedOffset
         cbUseBinaryImage.Checked = IPM.Seg_UseBinaryMaskImage
 

@@ -115,8 +115,8 @@ Public Class ImageProcessingTests
         Dim d As Data = Prepare()
         AddChannel(d, "A fixed", "A", Fixed(100))
         Dim dyn As ImageProcessingMethod = Fixed(0)
-        dyn.Seg_ThresholdFixed = False : dyn.Seg_ThresholdDyanmic = True
-        dyn.Seg_ThresholdDynamicKernelSize = 15 : dyn.Seg_ThersholdDynamicOffset = 20
+        dyn.Seg_ThresholdFixed = False : dyn.Seg_ThresholdDynamic = True
+        dyn.Seg_ThresholdDynamicKernelSize = 15 : dyn.Seg_ThresholdDynamicOffset = 20
         AddChannel(d, "A dynamic", "A", dyn)
         AddChannel(d, "B", "B", Fixed(100))
         Dim inv As ImageProcessingMethod = Fixed(100)
