@@ -36,7 +36,7 @@ Public Class Visualization
         For i As Integer = 0 To P.Length - 1
             Dim q As Point = P((i + 1) Mod P.Length)
             a += CDbl(P(i).X) * q.Y - CDbl(q.X) * P(i).Y
-            l += Math.Sqrt(CDbl(q.X - P(i).X) ^ 2 + CDbl(q.Y - P(i).Y) ^ 2)
+            l += Math.Sqrt((q.X - P(i).X) ^ 2 + (q.Y - P(i).Y) ^ 2)
         Next
         r.Area = CSng(Math.Abs(a) / 2)
         r.Perimeter = CSng(l)
