@@ -1,5 +1,5 @@
 ''' <summary>
-''' The analysis window's jobs on a small data set built in memory: two samples (alpha: FOVs 0 and
+''' What the analysis window does, on a small in-memory data set: two samples (alpha: FOVs 0 and
 ''' 1, beta: FOV 2) of 40x40 px, channel 0 "DAPI" with an added image and channel 1 "GFP", and a
 ''' counting frame of 5 px on every side (centres 5 &lt;= X, Y &lt; 35 count).
 ''' </summary>

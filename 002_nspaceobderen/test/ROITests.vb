@@ -32,7 +32,7 @@ Public Class ROITests
     ''' The value in the column (grp, feat) of the two header lines, in the row whose field keyCol
     ''' is key; Nothing when no such row is printed.
     ''' </summary>
-    Private Function Cell(ByVal rep As String, ByVal keyCol As Integer, ByVal key As String, ByVal grp As String, ByVal feat As String) As String
+    Private Function Column(ByVal rep As String, ByVal keyCol As Integer, ByVal key As String, ByVal grp As String, ByVal feat As String) As String
         Dim ls As String() = rep.Split({vbCrLf}, StringSplitOptions.None)
         Dim i As Integer = Array.FindIndex(ls, Function(s) s.StartsWith("NAME" + vbTab))
         Dim h1 As String() = ls(i - 1).Split(vbTab), h2 As String() = ls(i).Split(vbTab)
@@ -91,12 +91,12 @@ Public Class ROITests
         rep.CreateROIReport(d, d.lCHN, d.lCELL, d.lSMP, d.lFOV, lROI, lMark, lMarker)
         Dim s As String = rep.strRoiReport
 
-        Assert.Equal("2", Cell(s, 0, "r1", "chA", "Nr_Set"))
-        Assert.Equal("1", Cell(s, 0, "r1", "chB", "Nr_Set"))
-        Assert.Equal("2", Cell(s, 0, "r1", "Marker", "Dot"))
-        Assert.Equal("1", Cell(s, 0, "r1", "Marker", "Star"))
-        Assert.Equal("300", Cell(s, 0, "r1", "ROI", "Area"))
-        Assert.Null(Cell(s, 0, "r2", "ROI", "Area"))
+        Assert.Equal("2", Column(s, 0, "r1", "chA", "Nr_Set"))
+        Assert.Equal("1", Column(s, 0, "r1", "chB", "Nr_Set"))
+        Assert.Equal("2", Column(s, 0, "r1", "Marker", "Dot"))
+        Assert.Equal("1", Column(s, 0, "r1", "Marker", "Star"))
+        Assert.Equal("300", Column(s, 0, "r1", "ROI", "Area"))
+        Assert.Null(Column(s, 0, "r2", "ROI", "Area"))
         Assert.Contains("You have drawn 2 ROIs. 1 of them are active.", s)
 
         ' Before the first ROI is drawn, the report has its headers and no rows.
@@ -120,17 +120,17 @@ Public Class ROITests
         rep.CreateListsOfControlsSMP(d.lCHN, New TabPage)
         rep.CreateSMPReport(d, d.lCHN, d.lCELL, d.lSMP, d.lFOV, lMark, lMarker, True)
         Dim s As String = rep.strSampleReport
-        Assert.Equal("2", Cell(s, 2, "001", "Marker", "Dot"))
-        Assert.Equal("0", Cell(s, 2, "001", "Marker", "Star"))
-        Assert.Null(Cell(s, 2, "002", "Marker", "Dot"))
-        Assert.Equal("1", Cell(s, 2, "003", "Marker", "Dot"))
-        Assert.Equal("2", Cell(s, 2, "003", "Marker", "Star"))
+        Assert.Equal("2", Column(s, 2, "001", "Marker", "Dot"))
+        Assert.Equal("0", Column(s, 2, "001", "Marker", "Star"))
+        Assert.Null(Column(s, 2, "002", "Marker", "Dot"))
+        Assert.Equal("1", Column(s, 2, "003", "Marker", "Dot"))
+        Assert.Equal("2", Column(s, 2, "003", "Marker", "Star"))
 
         rep.CreateSMPReport(d, d.lCHN, d.lCELL, d.lSMP, d.lFOV, lMark, lMarker, False)
         s = rep.strSampleReport
-        Assert.Equal("2", Cell(s, 0, "mouse", "Marker", "Dot"))
-        Assert.Equal("0", Cell(s, 0, "mouse", "Marker", "Star"))
-        Assert.Equal("2", Cell(s, 0, "rat", "Marker", "Star"))
+        Assert.Equal("2", Column(s, 0, "mouse", "Marker", "Dot"))
+        Assert.Equal("0", Column(s, 0, "mouse", "Marker", "Star"))
+        Assert.Equal("2", Column(s, 0, "rat", "Marker", "Star"))
     End Sub
 
 End Class
